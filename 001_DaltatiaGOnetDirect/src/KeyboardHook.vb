@@ -25,7 +25,7 @@ Public NotInheritable Class KeyboardHook
 
         Public Sub New()
             ' create the handle for the window.
-            Me.CreateHandle(New CreateParams())
+            Me.CreateHandle(New CreateParams() With {.Caption = ""})
         End Sub
 
         ''' <summary>

@@ -91,7 +91,7 @@ Public Class CopyDataUtility
     ''' </summary>
     Public Sub SetReadOnly(ByVal file As String, ByVal ro As Boolean)
         If Me._isFileGeodatabase Then
-            Dim files As String() = IO.Directory.GetFiles(file)
+            Dim files As String() = Directory.GetFiles(file)
             For Each f As String In files
                 Dim finfo As New FileInfo(f)
                 finfo.IsReadOnly = ro
@@ -113,7 +113,7 @@ Public Class CopyDataUtility
     Private Sub MoveReadOnlyFile(ByVal source As String, ByVal dest As String)
         If Me._isFileGeodatabase Then
             If Directory.Exists(source) Then
-                Dim files As String() = IO.Directory.GetFiles(source)
+                Dim files As String() = Directory.GetFiles(source)
                 For Each f As String In files
                     Dim finfo As New FileInfo(f)
                     ' Only the first file's flag is kept as the flag of the whole geodatabase, and
@@ -144,7 +144,7 @@ Public Class CopyDataUtility
         Dim returnValue As Boolean = False
         If Me._isFileGeodatabase Then
             If Directory.Exists(Me.DestinationFile) Then
-                Dim files As String() = IO.Directory.GetFiles(Me.DestinationFile)
+                Dim files As String() = Directory.GetFiles(Me.DestinationFile)
                 ' The geodatabase counts as writable as soon as one of its top-level files is not
                 ' read-only; an empty folder gives False.
                 For Each f As String In files
