@@ -102,9 +102,7 @@ Public Class ApplicationTests
         Dim folder As String = NewFolder()
         Dim application = Daltatia.GOnetDirect.My.MyProject.Application
         application.LoadConfiguration(Path.Combine(folder, "Daltatia", "GOnetDirect", "GonetDirectConfig.xml"), "")
-        Dim user As New AzUser With {.Id = Guid.NewGuid(), .UserName = "jtremblay", .Password = application.EncriptPassword("Montreal 2015&")}
-        application.GonetDirectConfig.AzUsers.Users.Add(user)
-        application.SaveMultipleCities(application.GetFiltredList("Laval"), user, False)
+        AddAccount(application, "jtremblay", "Montreal 2015&", "Laval")
         Dim browser As String = Path.Combine(folder, "firefox.exe")
         Dim output As String = UseBrowser(browser, browser)
 
@@ -122,9 +120,7 @@ Public Class ApplicationTests
     Public Sub StartGoNetStartsTheDefautBrowserWhenTheHandlerIsNoKnownBrowser()
         Dim folder As String = NewFolder()
         Dim application = StartApplication(folder)
-        Dim user As New AzUser With {.Id = Guid.NewGuid(), .UserName = "mgagnon", .Password = application.EncriptPassword("Quebec2015")}
-        application.GonetDirectConfig.AzUsers.Users.Add(user)
-        application.SaveMultipleCities(application.GetFiltredList("Québec"), user, False)
+        AddAccount(application, "mgagnon", "Quebec2015", "Québec")
         Dim browser As String = Path.Combine(folder, "defaut-browser")
         Dim output As String = UseBrowser("/usr/bin/inconnu", browser)
         Dim settings = Daltatia.GOnetDirect.My.MySettings.Default

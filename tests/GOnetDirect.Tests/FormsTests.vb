@@ -10,13 +10,6 @@ Public Class FormsTests
         ForgetBrowser()
     End Sub
 
-    Private Shared Function AddAccount(application As Daltatia.GOnetDirect.My.MyApplication, userName As String, password As String, ParamArray cityNames As String()) As AzUser
-        Dim user As New AzUser With {.Id = Guid.NewGuid(), .UserName = userName, .Password = application.EncriptPassword(password)}
-        application.GonetDirectConfig.AzUsers.Users.Add(user)
-        application.SaveMultipleCities(application.GetFiltredList("").Where(Function(c) cityNames.Contains(c.Name)).ToList(), user, False)
-        Return user
-    End Function
-
     <Fact>
     Public Sub PressedHotKeyRaisesKeyPressedAndATakenCombinationIsRefused()
         Dim hook As New KeyboardHook

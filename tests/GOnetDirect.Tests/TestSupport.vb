@@ -39,6 +39,16 @@ Friend Module TestSupport
     End Function
 
     ''' <summary>
+    ''' Saves an account, its password in the stored form, with the named cities of the city list.
+    ''' </summary>
+    Friend Function AddAccount(application As App, userName As String, password As String, ParamArray cityNames As String()) As Daltatia.GOnetDirect.Settings.AzUser
+        Dim user As New Daltatia.GOnetDirect.Settings.AzUser With {.Id = Guid.NewGuid(), .UserName = userName, .Password = application.EncriptPassword(password)}
+        application.GonetDirectConfig.AzUsers.Users.Add(user)
+        application.SaveMultipleCities(application.GetFiltredList("").Where(Function(c) cityNames.Contains(c.Name)).ToList(), user, False)
+        Return user
+    End Function
+
+    ''' <summary>
     ''' Points the registry's http handler at handler, and writes at browserPath a browser that
     ''' records its arguments in the returned file.
     ''' </summary>
