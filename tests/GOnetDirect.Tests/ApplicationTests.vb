@@ -20,30 +20,39 @@ Public Class ApplicationTests
         Assert.Equal("4", application.GonetDirectConfig.VersionConfig)
     End Sub
 
+    ''' <summary>
+    ''' An older version's user.config, where the start looks for it under Mono, is migrated by the
+    ''' start, which then opens the portal of the city setting that a desktop shortcut names.
+    ''' </summary>
     <Fact>
     Public Sub StartMigratesAnOldUserConfig()
         Dim folder As String = NewFolder()
+        Dim application = Daltatia.GOnetDirect.My.MyProject.Application
         Dim userId As Guid = Guid.NewGuid()
-        Dim oldUserConfig As String = Path.Combine(folder, "user.config")
+        Dim settingId As Guid = Guid.NewGuid()
+        Dim oldUserConfig As String = Path.Combine(folder, "data", "GOnet Direct_evidencehere", "1.0.0.0", "user.config")
+        Directory.CreateDirectory(Path.GetDirectoryName(oldUserConfig))
         File.WriteAllText(oldUserConfig,
             "<configuration><userSettings><Daltatia.GOnetDirect.My.MySettings>" &
             "<setting name=""AppKey"" serializeAs=""String""><value>G</value></setting>" &
             "<setting name=""VersionConfig"" serializeAs=""String""><value>5.0.1.50</value></setting>" &
             "<setting name=""AzUsers"" serializeAs=""Xml""><value><AzUsers><Users><AzUser><Id>" & userId.ToString() &
-            "</Id><UserName>jtremblay</UserName><Password>secret</Password></AzUser></Users></AzUsers></value></setting>" &
-            "<setting name=""AzCitiesSettings"" serializeAs=""Xml""><value><AzCitiesSettings><Cities><AzCitySetting><Id>" & Guid.NewGuid().ToString() &
+            "</Id><UserName>jtremblay</UserName><Password>" & application.EncriptPassword("Montreal2015") & "</Password></AzUser></Users></AzUsers></value></setting>" &
+            "<setting name=""AzCitiesSettings"" serializeAs=""Xml""><value><AzCitiesSettings><Cities><AzCitySetting><Id>" & settingId.ToString() &
             "</Id><CityCode>65005</CityCode><UserId>" & userId.ToString() & "</UserId></AzCitySetting></Cities></AzCitiesSettings></value></setting>" &
             "</Daltatia.GOnetDirect.My.MySettings></userSettings></configuration>")
-        Dim application = Daltatia.GOnetDirect.My.MyProject.Application
+        Dim browser As String = Path.Combine(folder, "firefox.exe")
+        Dim output As String = UseBrowser(browser, browser)
 
-        application.LoadConfiguration(Path.Combine(folder, "GonetDirectConfig.xml"), oldUserConfig)
+        Assert.True(RunProgram(folder, settingId))
 
+        Assert.Equal("http://localhost:8765/GOnet?city=65005&userName=jtremblay&password=Montreal2015", WaitForText(output).Trim())
+        application.LoadConfiguration(Path.Combine(folder, "Daltatia", "GOnetDirect", "GonetDirectConfig.xml"), "")
         Dim config As GonetDirectConfig = application.GonetDirectConfig
         Assert.Equal("jtremblay", config.AzUsers.Users.Single().UserName)
         Assert.Equal(userId, config.AzCitiesSettings.Cities.Single().UserId)
         Assert.Equal("G", config.AppKey)
         Assert.Equal("5.0.1.50", config.VersionConfig)
-        Assert.True(File.Exists(Path.Combine(folder, "GonetDirectConfig.xml")))
     End Sub
 
     <Fact>
@@ -106,12 +115,7 @@ Public Class ApplicationTests
         Dim browser As String = Path.Combine(folder, "firefox.exe")
         Dim output As String = UseBrowser(browser, browser)
 
-        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Daltatia.GOnetDirect.exe") & """ " &
-                                          application.GonetDirectConfig.AzCitiesSettings.Cities.Single().Id.ToString()) With {.UseShellExecute = False}
-        start.EnvironmentVariables("XDG_CONFIG_HOME") = folder
-        Using program As Process = Process.Start(start)
-            Assert.True(program.WaitForExit(60000))
-        End Using
+        Assert.True(RunProgram(folder, application.GonetDirectConfig.AzCitiesSettings.Cities.Single().Id))
 
         Assert.Equal("http://localhost:8765/GOnet?city=65005&userName=jtremblay&password=Montreal%202015%26", WaitForText(output).Trim())
     End Sub

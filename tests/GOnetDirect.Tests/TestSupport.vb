@@ -62,6 +62,19 @@ Friend Module TestSupport
         Return output
     End Function
 
+    ''' <summary>
+    ''' Starts the program as a desktop shortcut does, with its settings under folder (the
+    ''' configuration file's and, in folder\data, user.config's); True once it has ended.
+    ''' </summary>
+    Friend Function RunProgram(folder As String, settingId As Guid) As Boolean
+        Dim start As New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Daltatia.GOnetDirect.exe") & """ " & settingId.ToString()) With {.UseShellExecute = False}
+        start.EnvironmentVariables("XDG_CONFIG_HOME") = folder
+        start.EnvironmentVariables("XDG_DATA_HOME") = Path.Combine(folder, "data")
+        Using program As Process = Process.Start(start)
+            Return program.WaitForExit(60000)
+        End Using
+    End Function
+
     Friend Sub ForgetBrowser()
         Registry.ClassesRoot.DeleteSubKeyTree("http", False)
     End Sub
