@@ -58,6 +58,8 @@ Public Class CustomAutoCompleteTextBox
         If Not Me.DesignMode AndAlso Me.Focused AndAlso Me.Text <> "" AndAlso Not Me.MyAutoCompleteSource Is Nothing Then
             Me._suggestListBox.DataSource = Me.MyAutoCompleteSource
             Me._suggestListBox.Visible = True
+        ElseIf Me.Text = "" Then
+            Me.HideSuggBox()
         End If
     End Sub
 

@@ -25,10 +25,12 @@ Public Class ListConfigurationsForm
 
     ''' <summary>
     ''' A user close only hides the form so the instance and its buttons are reused. Application
-    ''' exit and owner closing are let through, otherwise shutdown would be blocked.
+    ''' exit, owner closing, Windows shutdown and Task Manager are let through, otherwise shutdown
+    ''' would be blocked.
     ''' </summary>
     Private Sub ListConfigurationsForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
-        If e.CloseReason <> CloseReason.ApplicationExitCall And e.CloseReason <> CloseReason.FormOwnerClosing Then
+        If e.CloseReason <> CloseReason.ApplicationExitCall And e.CloseReason <> CloseReason.FormOwnerClosing _
+            And e.CloseReason <> CloseReason.WindowsShutDown And e.CloseReason <> CloseReason.TaskManagerClosing Then
             e.Cancel = True
             Me.Hide()
         End If
@@ -51,11 +53,11 @@ Public Class ListConfigurationsForm
         Me.BackColor = Color.White
         CityButtonsList.Display()
 
-        ' Centred from the screen bounds. For example, height 1080 and form height 300 give Top =
-        ' 390.
+        ' Centred in the bounds of its own screen. For example, a screen at Top 0 with height 1080
+        ' and form height 300 give Top = 390.
         Dim screen As Rectangle = GetScreen()
-        Dim top As Double = (screen.Height - Me.Height) / 2
-        Dim left As Double = (screen.Width - Me.Width) / 2
+        Dim top As Double = screen.Top + (screen.Height - Me.Height) / 2
+        Dim left As Double = screen.Left + (screen.Width - Me.Width) / 2
         Me.Top = top
         Me.Left = left
 

@@ -69,18 +69,18 @@ Public Class WizardForm
     ''' </summary>
     Private Sub SaveData()
         'Ajout de la nouveau config
-        Dim savedUser As AzUser = My.Application.GonetDirectConfig.AzUsers.Users.FirstOrDefault(Function(u) u.UserName = _user.UserName _
-                                                                                                   AndAlso u.Password = _user.Password)
+        Dim savedUser As AzUser = My.Application.GonetDirectConfig.AzUsers.Users.FirstOrDefault(Function(u) u.UserName = _user.UserName)
         'Création d'un nouveau user, sinon mise à jour
         If savedUser Is Nothing Then
-            ' No saved user matched both name and encrypted password, so the wizard's own object
-            ' is stored with a new Id.
+            ' No saved user has that name, so the wizard's own object is stored with a new Id.
             savedUser = _user
             savedUser.Id = Guid.NewGuid()
 
             My.Application.GonetDirectConfig.AzUsers.Users.Add(savedUser)
             My.Application.UpdateNewGonetConfig()
             _newUser = True
+        Else
+            savedUser.Password = _user.Password
         End If
 
         ' Cities are saved for both new and existing users.

@@ -55,6 +55,14 @@ Public Class FormsTests
             list.Show()
             Dim selected = list.CityButtonsList.GetType().GetField("_selectButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(list.CityButtonsList)
             Assert.Equal("Montréal", CType(selected, Button).Text)
+
+            ' A user's close only hides the list; a Windows shutdown or Task Manager close goes through.
+            Dim onFormClosing As MethodInfo = GetType(Form).GetMethod("OnFormClosing", BindingFlags.NonPublic Or BindingFlags.Instance)
+            For Each reason As CloseReason In {CloseReason.UserClosing, CloseReason.WindowsShutDown, CloseReason.TaskManagerClosing}
+                Dim closing As New FormClosingEventArgs(reason, False)
+                onFormClosing.Invoke(list, {closing})
+                Assert.Equal(reason = CloseReason.UserClosing, closing.Cancel)
+            Next
         End Using
     End Sub
 
