@@ -55,15 +55,16 @@ Public Class ArcMapRegistry
             Try
                 ' If the key is missing, garciaKey is Nothing, so the next call throws and the
                 ' Catch returns an empty string.
-                Dim garciaKey As RegistryKey = Registry.LocalMachine.OpenSubKey(ESRI_ARCGIS_PATH)
-                Dim garciaValues = garciaKey.GetValueNames
+                Using garciaKey As RegistryKey = Registry.LocalMachine.OpenSubKey(ESRI_ARCGIS_PATH)
+                    Dim garciaValues = garciaKey.GetValueNames
 
-                If garciaValues.Any(Function(s) s = REALVERSION_NAME) Then
-                    Dim realversion As String = CStr(garciaKey.GetValue(REALVERSION_NAME))
-                    Return realversion
-                End If
+                    If garciaValues.Any(Function(s) s = REALVERSION_NAME) Then
+                        Dim realversion As String = CStr(garciaKey.GetValue(REALVERSION_NAME))
+                        Return realversion
+                    End If
 
-                Return ""
+                    Return ""
+                End Using
             Catch
 
                 Return ""
@@ -98,17 +99,18 @@ Public Class ArcMapRegistry
             Throw New ArcMapRegistryException("La version de ArcGIS n'a pas pu être déterminée.")
         End If
 
-        Dim garciaKey As RegistryKey = Registry.CurrentUser.OpenSubKey(GarciaKeyPath, True)
+        Using garciaKey As RegistryKey = Registry.CurrentUser.OpenSubKey(GarciaKeyPath, True)
 
-        If garciaKey Is Nothing Then Return 1
+            If garciaKey Is Nothing Then Return 1
 
-        Dim garciaValues = garciaKey.GetValueNames
+            Dim garciaValues = garciaKey.GetValueNames
 
-        If garciaValues.Any(Function(s) s = USE_TEMPLATES_NAME) Then
-            Return CInt(garciaKey.GetValue(USE_TEMPLATES_NAME))
-        End If
+            If garciaValues.Any(Function(s) s = USE_TEMPLATES_NAME) Then
+                Return CInt(garciaKey.GetValue(USE_TEMPLATES_NAME))
+            End If
 
-        Return 1 'Default est setup to true
+            Return 1 'Default est setup to true
+        End Using
     End Function
 
     Sub SetUseTemplateNameValue(newValue As Integer)
@@ -122,11 +124,12 @@ Public Class ArcMapRegistry
             Dim garciaKey As RegistryKey = Registry.CurrentUser.OpenSubKey(GarciaKeyPath, True)
 
             If garciaKey Is Nothing Then
-                Registry.CurrentUser.CreateSubKey(GarciaKeyPath)
+                Registry.CurrentUser.CreateSubKey(GarciaKeyPath).Close()
                 garciaKey = Registry.CurrentUser.OpenSubKey(GarciaKeyPath, True)
             End If
 
             garciaKey.SetValue(USE_TEMPLATES_NAME, newValue)
+            garciaKey.Close()
         Catch ex As Exception
             ' The inner error message is dropped, so only this fixed message reaches the caller.
             Throw New ArcMapRegistryException("Impossible de changer la valeur du mode template de ArcMAP.")
@@ -138,15 +141,16 @@ Public Class ArcMapRegistry
     ''' converts to 0 and also gives True.
     ''' </summary>
     Function GetUseDisplayLanguage() As Boolean
-        Dim esriKey As RegistryKey = Registry.CurrentUser.OpenSubKey(ESRI_ARCGIS_DISPLAY_LANG)
+        Using esriKey As RegistryKey = Registry.CurrentUser.OpenSubKey(ESRI_ARCGIS_DISPLAY_LANG)
 
-        If esriKey Is Nothing Then Return True
+            If esriKey Is Nothing Then Return True
 
-        Dim value As Integer = CInt(esriKey.GetValue("UILANGID"))
+            Dim value As Integer = CInt(esriKey.GetValue("UILANGID"))
 
-        If value = 12 Then Return False 'French
+            If value = 12 Then Return False 'French
 
-        Return True
+            Return True
+        End Using
     End Function
 
     ReadOnly Property DataInteropInstalled() As Boolean
@@ -154,16 +158,17 @@ Public Class ArcMapRegistry
             Try
                 ' The extension counts as installed when the InstallDate value exists and is
                 ' non-empty; a missing key throws on GetValueNames and is caught as False.
-                Dim dataInteropKey As RegistryKey = Registry.LocalMachine.OpenSubKey(ESRI_DATAINTEROP_PATH)
-                Dim diValues = dataInteropKey.GetValueNames
+                Using dataInteropKey As RegistryKey = Registry.LocalMachine.OpenSubKey(ESRI_DATAINTEROP_PATH)
+                    Dim diValues = dataInteropKey.GetValueNames
 
-                If diValues.Any(Function(s) s = INSTALL_DATE) Then
-                    Dim timeS = CStr(dataInteropKey.GetValue(INSTALL_DATE))
-                    If timeS <> "" Then Return True
+                    If diValues.Any(Function(s) s = INSTALL_DATE) Then
+                        Dim timeS = CStr(dataInteropKey.GetValue(INSTALL_DATE))
+                        If timeS <> "" Then Return True
+                        Return False
+                    End If
+
                     Return False
-                End If
-
-                Return False
+                End Using
             Catch
 
                 Return False

@@ -75,7 +75,7 @@ Public Class CopyDataUtility
                 If ext = "" Then
                     _restoreFile = DestinationFile + Now.ToString("hhmmss") + ".garc"
                 Else
-                    _restoreFile = DestinationFile.Replace(ext, Now.ToString("hhmmss") + ext + ".garc")
+                    _restoreFile = DestinationFile.Remove(DestinationFile.Length - ext.Length) + Now.ToString("hhmmss") + ext + ".garc"
                 End If
             End If
             Return _restoreFile
