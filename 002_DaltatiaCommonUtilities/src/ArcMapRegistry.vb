@@ -119,13 +119,12 @@ Public Class ArcMapRegistry
         End If
 
         Try
-            ' When the key is missing, CreateSubKey builds the whole key path, and the key is then
-            ' reopened writable so SetValue can store newValue as a DWORD.
+            ' When the key is missing, CreateSubKey builds the whole key path and returns it
+            ' writable, so SetValue can store newValue as a DWORD.
             Dim garciaKey As RegistryKey = Registry.CurrentUser.OpenSubKey(GarciaKeyPath, True)
 
             If garciaKey Is Nothing Then
-                Registry.CurrentUser.CreateSubKey(GarciaKeyPath).Close()
-                garciaKey = Registry.CurrentUser.OpenSubKey(GarciaKeyPath, True)
+                garciaKey = Registry.CurrentUser.CreateSubKey(GarciaKeyPath)
             End If
 
             garciaKey.SetValue(USE_TEMPLATES_NAME, newValue)
