@@ -53,7 +53,7 @@ Public NotInheritable Class KeyboardHook
     End Class
 
     Private _window As New Window()
-    Private _currentId As New List(Of Integer)
+    Private _currentIds As New List(Of Integer)
 
 
     Public Event KeyPressed As EventHandler(Of KeyPressedEventArgs)
@@ -97,7 +97,7 @@ Public NotInheritable Class KeyboardHook
                                    ByVal key As Keys) As Integer
         ' generate a hot key id.
         Dim id As Integer = GetNextId()
-        _currentId.Add(id)
+        _currentIds.Add(id)
         ' register the hot key.
         If Not RegisterHotKey _
             (_window.Handle, _
@@ -120,10 +120,10 @@ Public NotInheritable Class KeyboardHook
         ' Ids start at 1, and a new one is one above the largest held. For example, held {1, 3}
         ' gives 4.
         Dim id As Integer
-        If _currentId.Count = 0 Then
+        If _currentIds.Count = 0 Then
             id = 1
         Else
-            id = _currentId.Max() + 1
+            id = _currentIds.Max() + 1
         End If
         Return id
     End Function
@@ -131,7 +131,7 @@ Public NotInheritable Class KeyboardHook
     Public Sub UnregisterHotKey(ByVal id As Integer)
         UnregisterHotKey(_window.Handle, id)
         ' Removing an id that is not held does nothing.
-        _currentId.Remove(id)
+        _currentIds.Remove(id)
     End Sub
 
     Private Sub WindowKeyPressed(sender As Object, args As KeyPressedEventArgs)
@@ -142,7 +142,7 @@ Public NotInheritable Class KeyboardHook
     ' Frees the resources.
     Sub Dispose() Implements IDisposable.Dispose
         ' unregister all the registered hot keys.
-        For Each id As Integer In _currentId
+        For Each id As Integer In _currentIds
             UnregisterHotKey(_window.Handle, id)
         Next
         ' dispose the inner native window.

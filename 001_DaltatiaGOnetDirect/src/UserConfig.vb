@@ -72,10 +72,10 @@ Public Class UserConfig
             Dim xmlDoc As XDocument = XDocument.Load(xmlFilePath)
 
             ''User config
-            Dim thingList = From elem In xmlDoc.Descendants("AzUsers")
+            Dim listUsers = From elem In xmlDoc.Descendants("AzUsers")
             ' When several AzUsers elements exist, the last one wins; when none exist, the empty
             ' AzUsers created above is kept.
-            For Each elem In thingList
+            For Each elem In listUsers
                 userSettings = _xmlutilitaire.DeserializeFromXElement(Of AzUsers)(elem)
             Next
 

@@ -45,7 +45,7 @@ Public Class WizardForm
 
 #Region "Methodes"
 
-    Private Sub FormSetupWizard_Load(sender As Object, e As EventArgs) Handles Me.Load
+    Private Sub WizardForm_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         ' This order is the wizard order. The user page must come before the cities and shortcut
         ' pages because it fills _user and _listCities.
