@@ -91,11 +91,10 @@ Friend Class ButtonsListControl
         _pan.Controls.Clear()
 
         For Each butt As Button In _buttonsList
-            Dim tagObj As Object = butt.Tag
             ' Matching uses the tag's late-bound city member, not the button text, so every tag
             ' must expose city. An empty search shows all buttons. Both sides have accents removed
             ' first, so "Séte" matches "Sete".
-            If (text = "") OrElse (RemoveDiacritics(tagObj.city).IndexOf(RemoveDiacritics(text), StringComparison.InvariantCultureIgnoreCase) > -1) Then
+            If (text = "") OrElse (RemoveDiacritics(butt.Tag.city).IndexOf(RemoveDiacritics(text), StringComparison.InvariantCultureIgnoreCase) > -1) Then
                 _pan.Controls.Add(butt)
                 butt.Top = top
                 top += 30

@@ -96,8 +96,8 @@ Public Class ConfigurationForm
 
         Using dialog As New FormModificationMotPasse
             dialog.ShowDialog(Me)
-            If CStr(dialog.NouveauMotPasse) <> "" Then
-                user.Password = My.Application.EncriptPassword(CStr(dialog.NouveauMotPasse))
+            If dialog.NouveauMotPasse <> "" Then
+                user.Password = My.Application.EncriptPassword(dialog.NouveauMotPasse)
                 My.Application.UpdateNewGonetConfig()
             End If
         End Using

@@ -21,7 +21,7 @@ Public Class FormModificationMotPasse
     ''' <summary>
     ''' This stays String.Empty if the form closes any way other than a matching Actualiser.
     ''' </summary>
-    Public ReadOnly Property NouveauMotPasse As Object
+    Public ReadOnly Property NouveauMotPasse As String
         Get
             Return Me._nouvmotpasse
         End Get

@@ -9,7 +9,7 @@ Public Class ListConfigurationsForm
     ''' <summary>
     ''' Shared so the last chosen municipality carries over to any new instance of this form.
     ''' </summary>
-    Private Shared _lastCity As Guid = [Guid].Empty
+    Private Shared _lastCity As Guid = Guid.Empty
 
     Public Sub New()
         InitializeComponent()

@@ -96,10 +96,8 @@ Public Class WizardForm
         Me._currentPanel = panel
 
         If TypeOf panel Is WizardListCitiesPanel Then
-            Dim listCitiesP As WizardListCitiesPanel = CType(panel, WizardListCitiesPanel)
-
             ' The list comes from the user step, so it is refreshed each time that step is left.
-            listCitiesP.SetListCities(_listCities)
+            CType(panel, WizardListCitiesPanel).SetListCities(_listCities)
         End If
 
         If TypeOf panel Is WizardUserPanel Then
@@ -160,7 +158,7 @@ Public Class WizardForm
         If TypeOf _currentPanel Is WizardCreateShortcut Then
             ' Saving happens when leaving the shortcut page, before the final page, which only
             ' closes the form.
-            Me._createShortcut = (CType(_currentPanel, WizardCreateShortcut)).CreateShortcut
+            Me._createShortcut = CType(_currentPanel, WizardCreateShortcut).CreateShortcut
 
             Me.SaveData()
         End If
