@@ -1,7 +1,7 @@
 Imports Daltatia.GOnetDirect.Settings
 Imports System.Windows.Forms
 Imports Daltatia.Common.Cities
-Imports AzUtilities
+Imports Daltatia.Common.Utilities
 Public Class ListConfigurationsForm
 
     Private _configurationForm As ConfigurationForm
