@@ -59,12 +59,12 @@ Friend Class ButtonsListControl
     End Property
 
     Public Sub AddButton(ByVal text As String, ByVal tag As Object, ByVal lastSelect As Boolean)
-        Dim obj As New Button()
-        obj.Text = text
-        obj.Tag = tag
-        Me.Buttons.Add(obj)
+        Dim newButton As New Button()
+        newButton.Text = text
+        newButton.Tag = tag
+        Me.Buttons.Add(newButton)
         ' If several buttons are flagged, the last one added wins.
-        If lastSelect Then _selectButton = obj
+        If lastSelect Then _selectButton = newButton
     End Sub
 
     Private Function RemoveDiacritics(ByVal text As String) As String
