@@ -38,11 +38,11 @@ Public Class ArcMapRegistry
             ' with no dot is returned whole.
             Dim realversion As String = ArcGISFullVersion
             If realversion = "" Then Return ""
-            Dim td = realversion.Split("."c)
-            If td.Count < 2 Then
-                Return td(0)
+            Dim versionParts = realversion.Split("."c)
+            If versionParts.Count < 2 Then
+                Return versionParts(0)
             Else
-                Return String.Format("{0}.{1}", td(0), td(1))
+                Return String.Format("{0}.{1}", versionParts(0), versionParts(1))
             End If
         End Get
     End Property
@@ -53,14 +53,13 @@ Public Class ArcMapRegistry
     ReadOnly Property ArcGISFullVersion() As String
         Get
             Try
-                ' If the key is missing, garciaKey is Nothing, so the next call throws and the
+                ' If the key is missing, arcgisKey is Nothing, so the next call throws and the
                 ' Catch returns an empty string.
-                Using garciaKey As RegistryKey = Registry.LocalMachine.OpenSubKey(ESRI_ARCGIS_PATH)
-                    Dim garciaValues = garciaKey.GetValueNames
+                Using arcgisKey As RegistryKey = Registry.LocalMachine.OpenSubKey(ESRI_ARCGIS_PATH)
+                    Dim arcgisValues = arcgisKey.GetValueNames
 
-                    If garciaValues.Any(Function(s) s = REALVERSION_NAME) Then
-                        Dim realversion As String = CStr(garciaKey.GetValue(REALVERSION_NAME))
-                        Return realversion
+                    If arcgisValues.Any(Function(s) s = REALVERSION_NAME) Then
+                        Return CStr(arcgisKey.GetValue(REALVERSION_NAME))
                     End If
 
                     Return ""
@@ -81,8 +80,7 @@ Public Class ArcMapRegistry
 
                 ' Version 10.8, for example, gives Software\ESRI\Desktop10.8\ArcMap\Garcia, which
                 ' the methods below open under the current user hive.
-                Dim keyPath As String = String.Format(GARCIA_KEY_PATH_FORMAT, version)
-                Return keyPath
+                Return String.Format(GARCIA_KEY_PATH_FORMAT, version)
 
             Catch
                 Return ""
@@ -161,8 +159,8 @@ Public Class ArcMapRegistry
                     Dim diValues = dataInteropKey.GetValueNames
 
                     If diValues.Any(Function(s) s = INSTALL_DATE) Then
-                        Dim timeS = CStr(dataInteropKey.GetValue(INSTALL_DATE))
-                        If timeS <> "" Then Return True
+                        Dim installDate = CStr(dataInteropKey.GetValue(INSTALL_DATE))
+                        If installDate <> "" Then Return True
                         Return False
                     End If
 
