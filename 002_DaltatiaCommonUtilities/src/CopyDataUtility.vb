@@ -54,9 +54,9 @@ Public Class CopyDataUtility
         Dim returnValue As Boolean = True
         If Not _isFileGeodatabase Then
             If File.Exists(DestinationFile) = True Then
-                Dim FileA As New FileInfo(SourceFile)
-                Dim FileB As New FileInfo(DestinationFile)
-                returnValue = Not FileA.LastWriteTime.Ticks = FileB.LastWriteTime.Ticks
+                Dim sourceInfo As New FileInfo(SourceFile)
+                Dim destinationInfo As New FileInfo(DestinationFile)
+                returnValue = Not sourceInfo.LastWriteTime.Ticks = destinationInfo.LastWriteTime.Ticks
             End If
         End If
 
@@ -174,10 +174,10 @@ Public Class CopyDataUtility
         Try
             ' The parent folder of the target is created first, so the copy cannot fail on a
             ' missing directory.
-            Dim currentEnv As String = Path.GetDirectoryName(DestinationFile)
+            Dim targetFolder As String = Path.GetDirectoryName(DestinationFile)
 
-            If Not Directory.Exists(currentEnv) Then
-                Directory.CreateDirectory(currentEnv)
+            If Not Directory.Exists(targetFolder) Then
+                Directory.CreateDirectory(targetFolder)
             End If
 
             If Me._isFileGeodatabase Then
