@@ -125,8 +125,9 @@ Public Class ArcMapRegistry
                 garciaKey = Registry.CurrentUser.CreateSubKey(GarciaKeyPath)
             End If
 
-            garciaKey.SetValue(USE_TEMPLATES_NAME, newValue)
-            garciaKey.Close()
+            Using garciaKey
+                garciaKey.SetValue(USE_TEMPLATES_NAME, newValue)
+            End Using
         Catch ex As Exception
             ' The inner error message is dropped, so only this fixed message reaches the caller.
             Throw New ArcMapRegistryException("Impossible de changer la valeur du mode template de ArcMAP.")
